@@ -1,0 +1,8 @@
+Module UiText
+    Public PrimaryText As String
+    Public SecondaryText As String
+    Public FooterText As String
+    Public HeaderText As String
+
+
+End Module

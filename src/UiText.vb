@@ -1,4 +1,4 @@
-Module UiText
+Public Module UiText
     Public PrimaryText As String
     Public SecondaryText As String
     Public FooterText As String

@@ -134,6 +134,9 @@ Public Class Utility
         System.Windows.Forms.Application.CurrentCulture.NumberFormat.NumberDecimalSeparator = ","
         System.Windows.Forms.Application.CurrentCulture.NumberFormat.NumberGroupSeparator = "."
         System.Windows.Forms.Application.CurrentCulture.DateTimeFormat.ShortTimePattern = "HH:mm:ss"
+        ' Mono's Application.CurrentCulture does not set the thread's culture, which the date and
+        ' number conversions read; on Windows this line changes nothing.
+        System.Threading.Thread.CurrentThread.CurrentCulture = System.Windows.Forms.Application.CurrentCulture
 
     End Sub
 

@@ -1,0 +1,19 @@
+Imports Protect
+
+' A host program's part: it sets the mail texts, shows the registration dialog and reads its result.
+Module Program
+
+    <STAThread()> _
+    Sub Main()
+        UiText.PrimaryText = "registrations@supplier.example"
+        UiText.SecondaryText = "host@customer.example"
+        UiText.FooterText = "Sent by the example host."
+        UiText.HeaderText = "New registration"
+
+        Using dlg As New frmRegister2
+            dlg.ShowDialog()
+            Console.WriteLine("nRetValue = " & dlg.nRetValue)
+        End Using
+    End Sub
+
+End Module

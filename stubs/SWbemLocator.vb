@@ -15,10 +15,9 @@ Public Class SWbemLocator
     End Function
 
     Public Function ExecQuery(ByVal strQuery As String) As List(Of SWbemLocator)
+        Dim serial As String = Environment.GetEnvironmentVariable("DISK_SERIAL")
         Dim media As New List(Of SWbemLocator)
-        If Environment.GetEnvironmentVariable("DISK_SERIAL") IsNot Nothing Then
-            media.Add(New SWbemLocator With {.SerialNumber = Environment.GetEnvironmentVariable("DISK_SERIAL")})
-        End If
+        If serial IsNot Nothing Then media.Add(New SWbemLocator With {.SerialNumber = serial})
         Return media
     End Function
 

@@ -5,7 +5,9 @@ Imports System.Text.RegularExpressions
 ' it as "title|message".
 Public Class DialogTests
 
-    Private Shared ReadOnly KeyFile As String = Path.Combine(Application.StartupPath, "BismillahirramnirRahim")
+    ' The key file's name is also its passphrase.
+    Private Const KeyName As String = "BismillahirramnirRahim"
+    Private Shared ReadOnly KeyFile As String = Path.Combine(Application.StartupPath, KeyName)
 
     Private Class DialogRun
         Public Boxes As New List(Of String)
@@ -44,14 +46,15 @@ Public Class DialogTests
     End Sub
 
     Private Shared Function KeyLine(ByVal index As Integer) As String
-        Return New Utility().DecryptMD5(File.ReadAllLines(KeyFile)(index), "BismillahirramnirRahim")
+        Return New Utility().DecryptMD5(File.ReadAllLines(KeyFile)(index), KeyName)
     End Function
 
     <Fact>
     Public Sub Load_ShowsTheCodeMadeFromTheDiskSerial()
         Dim code As String = String.Empty
+        Dim readCode As Action(Of frmRegister2) = Sub(dlg) code = Regex.Replace(dlg.Controls("TextBox1").Text, "\D", String.Empty)
         Environment.SetEnvironmentVariable("DISK_SERIAL", "99999999")
-        Dim run As DialogRun = DialogTests.Run(Sub(dlg) code = Regex.Replace(dlg.Controls("TextBox1").Text, "\D", String.Empty))
+        Dim run As DialogRun = DialogTests.Run(readCode)
 
         Assert.Empty(run.Boxes)
         Assert.False(run.ClosedByItself)
@@ -60,7 +63,7 @@ Public Class DialogTests
         Assert.Equal((11 * t).ToString, code.Substring(1, code.Length - 2))
 
         Environment.SetEnvironmentVariable("DISK_SERIAL", "9999A999")
-        DialogTests.Run(Sub(dlg) code = Regex.Replace(dlg.Controls("TextBox1").Text, "\D", String.Empty))
+        DialogTests.Run(readCode)
         Assert.Matches("^[5-9]0[0-9]$", code)
     End Sub
 
@@ -80,7 +83,7 @@ Public Class DialogTests
     Public Sub Load_WithCorruptKeyFile_SaysSoAndCloses()
         Dim original As String() = File.ReadAllLines(KeyFile)
         Dim corrupt As String() = CType(original.Clone, String())
-        corrupt(6) = New Utility().EncryptMD5("B", "BismillahirramnirRahim")
+        corrupt(6) = New Utility().EncryptMD5("B", KeyName)
         File.WriteAllLines(KeyFile, corrupt)
         Try
             Dim run As DialogRun = DialogTests.Run(Nothing)

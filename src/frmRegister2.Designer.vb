@@ -23,8 +23,8 @@ Partial Class frmRegister2
         Me.HeaderLabel2 = New System.Windows.Forms.Label
         Me.CodeTextBox = New System.Windows.Forms.TextBox
         Me.CodeLabel2 = New System.Windows.Forms.Label
-        Me.CancelButton = New System.Windows.Forms.Button
-        Me.OkButton = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnOk = New System.Windows.Forms.Button
         Me.NoticeLabel2 = New System.Windows.Forms.Label
         Me.FirstHintLabel2 = New System.Windows.Forms.Label
         Me.SecondHintLabel2 = New System.Windows.Forms.Label
@@ -69,23 +69,23 @@ Partial Class frmRegister2
         Me.CodeLabel2.Text = "Registration Number:"
         Me.CodeLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'CancelButton
+        'btnCancel
         '
-        Me.CancelButton.Location = New System.Drawing.Point(243, 227)
-        Me.CancelButton.Name = "btnCancel"
-        Me.CancelButton.Size = New System.Drawing.Size(75, 23)
-        Me.CancelButton.TabIndex = 3
-        Me.CancelButton.Text = "Cancel"
-        Me.CancelButton.UseVisualStyleBackColor = True
+        Me.btnCancel.Location = New System.Drawing.Point(243, 227)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
+        Me.btnCancel.TabIndex = 3
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.UseVisualStyleBackColor = True
         '
-        'OkButton
+        'btnOk
         '
-        Me.OkButton.Location = New System.Drawing.Point(166, 227)
-        Me.OkButton.Name = "btnOk"
-        Me.OkButton.Size = New System.Drawing.Size(75, 23)
-        Me.OkButton.TabIndex = 2
-        Me.OkButton.Text = "Register"
-        Me.OkButton.UseVisualStyleBackColor = True
+        Me.btnOk.Location = New System.Drawing.Point(166, 227)
+        Me.btnOk.Name = "btnOk"
+        Me.btnOk.Size = New System.Drawing.Size(75, 23)
+        Me.btnOk.TabIndex = 2
+        Me.btnOk.Text = "Register"
+        Me.btnOk.UseVisualStyleBackColor = True
         '
         'NoticeLabel2
         '
@@ -206,8 +206,8 @@ Partial Class frmRegister2
         Me.Controls.Add(Me.SecondHintLabel2)
         Me.Controls.Add(Me.FirstHintLabel2)
         Me.Controls.Add(Me.NoticeLabel2)
-        Me.Controls.Add(Me.OkButton)
-        Me.Controls.Add(Me.CancelButton)
+        Me.Controls.Add(Me.btnOk)
+        Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.CodeTextBox)
         Me.Controls.Add(Me.CodeLabel2)
         Me.Controls.Add(Me.MachineIdTextBox)
@@ -227,8 +227,8 @@ Partial Class frmRegister2
     Friend WithEvents HeaderLabel2 As System.Windows.Forms.Label
     Friend WithEvents CodeTextBox As System.Windows.Forms.TextBox
     Friend WithEvents CodeLabel2 As System.Windows.Forms.Label
-    Friend Shadows WithEvents CancelButton As System.Windows.Forms.Button
-    Friend WithEvents OkButton As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents NoticeLabel2 As System.Windows.Forms.Label
     Friend WithEvents FirstHintLabel2 As System.Windows.Forms.Label
     Friend WithEvents SecondHintLabel2 As System.Windows.Forms.Label

@@ -189,13 +189,13 @@ Public Class frmRegister2
 
     End Function
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         nRetValue = 0
         ' Cancel ends the whole application, not only this dialog.
         Application.Exit()
     End Sub
 
-    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim dirKey As String
         dirKey = System.Environment.SystemDirectory + "\" + v_b_rescued_key84_key
 
@@ -313,7 +313,7 @@ Public Class frmRegister2
         End If
 
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter Then
-            Me.OkButton.Focus()
+            Me.btnOk.Focus()
         End If
     End Sub
 End Class

@@ -301,13 +301,13 @@ Public Class frmRegister2
 
     End Sub
 
-    Private Sub txtName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MachineIdTextBox.KeyDown
+    Private Sub MachineIdTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MachineIdTextBox.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Me.CodeTextBox.Focus()
         End If
     End Sub
 
-    Private Sub txtEmail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CodeTextBox.KeyDown
+    Private Sub CodeTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CodeTextBox.KeyDown
         If e.KeyCode = Keys.Up Then
             Me.MachineIdTextBox.Focus()
         End If

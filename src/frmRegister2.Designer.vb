@@ -32,7 +32,7 @@ Partial Class frmRegister2
         Me.SupportLabel2 = New System.Windows.Forms.Label
         Me.MachineIdTextBox = New System.Windows.Forms.TextBox
         Me.ContactHintLabel2 = New System.Windows.Forms.Label
-        Me.ExpiryLabel2 = New System.Windows.Forms.Label
+        Me.SupplierEmailLabel = New System.Windows.Forms.Label
         Me.LogoPictureBox = New System.Windows.Forms.PictureBox
         CType(Me.LogoPictureBox, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -167,16 +167,16 @@ Partial Class frmRegister2
         Me.ContactHintLabel2.TabIndex = 12
         Me.ContactHintLabel2.Text = "formatnumber(888888888)"
         '
-        'ExpiryLabel2
+        'SupplierEmailLabel
         '
-        Me.ExpiryLabel2.AutoSize = True
-        Me.ExpiryLabel2.BackColor = System.Drawing.Color.Transparent
-        Me.ExpiryLabel2.Font = New System.Drawing.Font("Book Antiqua", 11.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ExpiryLabel2.Location = New System.Drawing.Point(13, 110)
-        Me.ExpiryLabel2.Name = "Label8"
-        Me.ExpiryLabel2.Size = New System.Drawing.Size(82, 17)
-        Me.ExpiryLabel2.TabIndex = 13
-        Me.ExpiryLabel2.Text = "info@email.com"
+        Me.SupplierEmailLabel.AutoSize = True
+        Me.SupplierEmailLabel.BackColor = System.Drawing.Color.Transparent
+        Me.SupplierEmailLabel.Font = New System.Drawing.Font("Book Antiqua", 11.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SupplierEmailLabel.Location = New System.Drawing.Point(13, 110)
+        Me.SupplierEmailLabel.Name = "Label8"
+        Me.SupplierEmailLabel.Size = New System.Drawing.Size(82, 17)
+        Me.SupplierEmailLabel.TabIndex = 13
+        Me.SupplierEmailLabel.Text = "info@email.com"
         '
         'LogoPictureBox
         '
@@ -199,7 +199,7 @@ Partial Class frmRegister2
         Me.ClientSize = New System.Drawing.Size(333, 259)
         Me.ControlBox = False
         Me.Controls.Add(Me.LogoPictureBox)
-        Me.Controls.Add(Me.ExpiryLabel2)
+        Me.Controls.Add(Me.SupplierEmailLabel)
         Me.Controls.Add(Me.ContactHintLabel2)
         Me.Controls.Add(Me.SupportLabel2)
         Me.Controls.Add(Me.ProductLabel2)
@@ -236,6 +236,6 @@ Partial Class frmRegister2
     Friend WithEvents SupportLabel2 As System.Windows.Forms.Label
     Friend WithEvents MachineIdTextBox As System.Windows.Forms.TextBox
     Friend WithEvents ContactHintLabel2 As System.Windows.Forms.Label
-    Friend WithEvents ExpiryLabel2 As System.Windows.Forms.Label
+    Friend WithEvents SupplierEmailLabel As System.Windows.Forms.Label
     Friend WithEvents LogoPictureBox As System.Windows.Forms.PictureBox
 End Class

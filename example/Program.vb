@@ -5,10 +5,10 @@ Module Program
 
     <STAThread()> _
     Sub Main()
-        UiText.PrimaryText = "registrations@supplier.example"
-        UiText.SecondaryText = "host@customer.example"
-        UiText.FooterText = "Sent by the example host."
-        UiText.HeaderText = "New registration"
+        UiText.MailTo = "registrations@supplier.example"
+        UiText.MailFrom = "host@customer.example"
+        UiText.MailFooter = "Sent by the example host."
+        UiText.MailSubject = "New registration"
 
         Using dlg As New frmRegister2
             dlg.ShowDialog()

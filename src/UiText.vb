@@ -1,8 +1,8 @@
 Public Module UiText
-    Public PrimaryText As String
-    Public SecondaryText As String
-    Public FooterText As String
-    Public HeaderText As String
+    Public MailTo As String
+    Public MailFrom As String
+    Public MailFooter As String
+    Public MailSubject As String
 
 
 End Module

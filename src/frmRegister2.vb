@@ -289,8 +289,8 @@ Public Class frmRegister2
             ' The licence file is already written and nRetValue is already 1 here, so a failure in
             ' sendMail2 reaches the Catch without undoing either.
             Me.Hide()
-            myKey.sendMail2(UiText.PrimaryText, UiText.SecondaryText, UiText.FooterText, _
-                  UiText.HeaderText, Me.CodeTextBox.Text.Trim + "-" + v_s_serialNumber, strResult)
+            myKey.sendMail2(UiText.MailTo, UiText.MailFrom, UiText.MailFooter, _
+                  UiText.MailSubject, Me.CodeTextBox.Text.Trim + "-" + v_s_serialNumber, strResult)
 
             Me.Close()
 

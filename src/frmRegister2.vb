@@ -56,8 +56,6 @@ Public Class frmRegister2
 
         var_s = 1
         jinSN = 0
-        Dim strKey As String
-        strKey = String.Empty
 
         For i As Integer = 0 To Len(pInfo) - 1
             var_s = var_s * Val(pInfo.Chars(i))

@@ -58,12 +58,11 @@ Public Class Utility
         mobjCryptoService.Key = lbKey
         mobjCryptoService.Mode = CipherMode.ECB
         objEncrypter_Encoding = mobjCryptoService.CreateEncryptor
-        Dim str_in_encrypter As String = str
         Try
-            If str_in_encrypter.Length > 0 Then
+            If str.Length > 0 Then
                 Dim byteIn() As Byte
                 Try
-                    byteIn = UTF8Encoding.UTF8.GetBytes(str_in_encrypter)
+                    byteIn = UTF8Encoding.UTF8.GetBytes(str)
                 Catch inEx As Exception
                     Return ResourceStrings.ai(-1625485360)
                 End Try
@@ -72,7 +71,7 @@ Public Class Utility
         Catch ex As Exception
             Return ResourceStrings.ai(-1625485336)
         End Try
-        Return str_in_encrypter
+        Return str
     End Function
 
     Public Function Decrypt_Encoding(ByVal str As String, ByVal str_key As String) As String
@@ -82,12 +81,11 @@ Public Class Utility
         mobjCryptoService.Key = lbKey
         mobjCryptoService.Mode = CipherMode.ECB
         objDecrypter_Encoding = mobjCryptoService.CreateDecryptor
-        Dim str_in_decrypter As String = str
         Try
-            If str_in_decrypter.Length > 0 Then
+            If str.Length > 0 Then
                 Dim byteIn() As Byte
                 Try
-                    byteIn = System.Convert.FromBase64String(str_in_decrypter)
+                    byteIn = System.Convert.FromBase64String(str)
                 Catch inEx As Exception
                     Return ResourceStrings.ai(-1625485360)
                 End Try
@@ -96,7 +94,7 @@ Public Class Utility
         Catch ex As Exception
             Return ResourceStrings.ai(-1625485336)
         End Try
-        Return str_in_decrypter
+        Return str
     End Function
 
     Public Function GetLegalKey(ByVal Key As String) As Byte()

@@ -13,7 +13,7 @@ xvfb=$!
 smtp=$!
 trap 'kill $xvfb $smtp; rm -rf "$work"' EXIT
 for i in $(seq 50); do
-    (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null && break
+    [ -S /tmp/.X11-unix/X99 ] && (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null && break
     sleep 0.2
 done
 
